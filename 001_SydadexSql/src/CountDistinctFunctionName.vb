@@ -1,0 +1,14 @@
+<System.ComponentModel.Description("COUNTDISTINCT")>
+Friend Class CountDistinctFunctionName
+    Inherits AggregationFunctionName
+
+    Sub New(ByVal name As String)
+        MyBase.New(name)
+    End Sub
+    Public Overrides Function SqlFunctionCode(functionValue As FunctionValue, config As Config) As SqlString
+        ' Only the first argument is used, and no OVER or WITHIN GROUP is emitted because the base
+        ' logic is bypassed.
+        Dim arg = functionValue.Arguments.First.Code(config)
+        Return String.Format("count(DISTINCT {0})", arg)
+    End Function
+End Class

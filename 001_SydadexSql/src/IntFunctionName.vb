@@ -1,0 +1,13 @@
+Imports System.ComponentModel
+
+''' <summary>
+''' A single-argument CAST to Name; all behaviour comes from DataTypeFunctionName.
+''' </summary>
+<Description("int")>
+Friend Class IntFunctionName
+    Inherits DataTypeFunctionName
+    Public Sub New(name As String)
+        MyBase.New(name)
+    End Sub
+
+End Class

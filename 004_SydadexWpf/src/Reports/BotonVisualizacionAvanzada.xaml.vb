@@ -1,0 +1,5 @@
+Namespace Reports
+Public Partial Class BotonVisualizacionAvanzada
+
+End Class
+End Namespace
