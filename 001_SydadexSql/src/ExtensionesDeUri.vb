@@ -119,8 +119,8 @@ Public Module ExtensionesDeUri
               progress.Report(bytesCopiados)
             Loop
             Dim mb = bytesCopiados.Divide(1038336.0)
-            If progress IsNot Nothing Then progress.WriteLog($"Descarga finalizada ({mb.Round(1)} Mb.)")
-            If progress IsNot Nothing Then progress.WriteLog($"Tiempo descarga: {t0.SecondsElapsed(2).Round(1)} s. ({mb.Divide(t0.SecondsElapsed(2)).Round(2)} Mb/s)")
+            If progress IsNot Nothing Then progress.WriteLog($"Descarga finalizada ({Math.Round(mb, 1)} Mb.)")
+            If progress IsNot Nothing Then progress.WriteLog($"Tiempo descarga: {Math.Round(t0.SecondsElapsed(2), 1)} s. ({Math.Round(mb.Divide(t0.SecondsElapsed(2)), 2)} Mb/s)")
             Return ms.ToArray
           End Using
         End Using
@@ -129,6 +129,14 @@ Public Module ExtensionesDeUri
   End Function
 
 #End Region
+
+  ''' <summary>
+  ''' The path appended to the address, one slash between them.
+  ''' </summary>
+  <Extension()>
+  Public Function CombineUrl(uri As Uri, path As String) As Uri
+    Return New Uri(uri.ToString.TrimEnd("/"c) & "/" & path.TrimStart("/"c))
+  End Function
 
   <Extension()>
   Private Function GetResponse(uri As Uri, options As HttpClientOptions, headers As Dictionary(Of String, String)) As HttpResponseMessage
