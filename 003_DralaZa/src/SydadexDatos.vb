@@ -81,6 +81,14 @@ Public Class AmazonClient
     End Get
   End Property
 
+  ''' <summary>
+  ''' The SDK leaves a response's empty lists as Nothing unless told otherwise; the clients here
+  ''' read them as lists.
+  ''' </summary>
+  Shared Sub New()
+    AWSConfigs.InitializeCollections = True
+  End Sub
+
   Public Sub New()
     Me.New(AmazonProfiles.DefaultProfile)
   End Sub
@@ -228,8 +236,10 @@ Public MustInherit Class AmazonProperties
 
   Public Shared ReadOnly Property MetadataUrl As Uri
     Get
-      ' The link-local EC2 instance metadata endpoint, reachable only from inside an instance.
-      Return "http://169.254.169.254/latest/meta-data/".ToUri
+      ' The link-local EC2 instance metadata endpoint, reachable only from inside an instance, unless
+      ' the SDK's setting AWS_EC2_METADATA_SERVICE_ENDPOINT names another.
+      Dim endpoint = If(Environment.GetEnvironmentVariable("AWS_EC2_METADATA_SERVICE_ENDPOINT"), "http://169.254.169.254").TrimEnd("/"c)
+      Return $"{endpoint}/latest/meta-data/".ToUri
     End Get
   End Property
 
