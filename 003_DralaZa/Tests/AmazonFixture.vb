@@ -52,9 +52,9 @@ Public Class AmazonFixture
     ''' <summary>
     ''' Sends a raw request to the server, signed for the service in the credential scope it routes by.
     ''' </summary>
-    Public Function Send(service As String, method As HttpMethod, path As String, body As String, Optional target As String = Nothing) As String
+    Public Function Send(service As String, method As HttpMethod, path As String, body As String, Optional target As String = Nothing, Optional region As String = "us-east-1") As String
         Using client As New HttpClient, request As New HttpRequestMessage(method, Endpoint & path)
-            request.Headers.TryAddWithoutValidation("Authorization", $"AWS4-HMAC-SHA256 Credential=testing/20260101/us-east-1/{service}/aws4_request, SignedHeaders=host, Signature=0")
+            request.Headers.TryAddWithoutValidation("Authorization", $"AWS4-HMAC-SHA256 Credential=testing/20260101/{region}/{service}/aws4_request, SignedHeaders=host, Signature=0")
             If target IsNot Nothing Then request.Headers.Add("X-Amz-Target", target)
             If body IsNot Nothing Then request.Content = New StringContent(body, System.Text.Encoding.UTF8, If(target Is Nothing, "text/xml", "application/x-amz-json-1.1"))
             Dim response = client.SendAsync(request).Result
