@@ -17,14 +17,17 @@ Public Module Extensiones
         Return CInt(value)
     End Function
 
+    ''' <summary>
+    ''' The quotient, or 0 when the divisor is 0 (a rate over no time).
+    ''' </summary>
     <Extension()>
     Public Function Divide(dividend As Double, divisor As Double) As Double
-        Return dividend / divisor
+        Return If(divisor = 0, 0, dividend / divisor)
     End Function
 
     <Extension()>
     Public Function Divide(dividend As Long, divisor As Double) As Double
-        Return dividend / divisor
+        Return CDbl(dividend).Divide(divisor)
     End Function
 
     <Extension()>

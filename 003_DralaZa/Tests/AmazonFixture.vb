@@ -1,46 +1,17 @@
 Imports System.Net.Http
-Imports System.Net.Sockets
 
 ''' <summary>
-''' A local AWS server (moto_server) on 127.0.0.1 for the whole test run, with the settings that
-''' point the SDK, the stand-ins and the EC2 metadata probe at it.
+''' The local AWS server for the whole test run.
 ''' </summary>
 Public Class AmazonFixture
     Implements IDisposable
 
-    Private ReadOnly Server As Process
-    Public ReadOnly Endpoint As String
+    Private ReadOnly Server As New LocalAws.LocalAwsServer(New Dictionary(Of String, String) From {{"MOTO_S3_DEFAULT_MAX_KEYS", "3"}})
 
     Public Sub New()
-        Dim probe As New TcpListener(Net.IPAddress.Loopback, 0)
-        probe.Start()
-        Dim port = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
-        probe.Stop()
-        Endpoint = $"http://127.0.0.1:{port}"
-        Dim start As New ProcessStartInfo("moto_server", $"-H 127.0.0.1 -p {port}") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
-        ' Small pages, so that paging is followed with a few objects.
-        start.Environment("MOTO_S3_DEFAULT_MAX_KEYS") = "3"
-        Try
-            Server = Process.Start(start)
-        Catch ex As ComponentModel.Win32Exception
-            Throw New InvalidOperationException("moto_server is not installed: the AWS tests need it.", ex)
-        End Try
-        Server.BeginOutputReadLine()
-        Server.BeginErrorReadLine()
-        Environment.SetEnvironmentVariable("AWS_ENDPOINT_URL", Endpoint)
-        Environment.SetEnvironmentVariable("AWS_EC2_METADATA_SERVICE_ENDPOINT", Endpoint)
+        ' Small pages above, so that paging is followed with a few objects; keys for the EC2 profile.
         Environment.SetEnvironmentVariable("AWS_ACCESS_KEY_ID", "testing")
         Environment.SetEnvironmentVariable("AWS_SECRET_ACCESS_KEY", "testing")
-        Using client As New HttpClient
-            For i = 1 To 100
-                Try
-                    client.GetAsync(Endpoint & "/moto-api/").Wait()
-                    Exit For
-                Catch ex As Exception
-                    Threading.Thread.Sleep(200)
-                End Try
-            Next
-        End Using
     End Sub
 
     ''' <summary>
@@ -53,7 +24,7 @@ Public Class AmazonFixture
     ''' Sends a raw request to the server, signed for the service in the credential scope it routes by.
     ''' </summary>
     Public Function Send(service As String, method As HttpMethod, path As String, body As String, Optional target As String = Nothing, Optional region As String = "us-east-1") As String
-        Using client As New HttpClient, request As New HttpRequestMessage(method, Endpoint & path)
+        Using client As New HttpClient, request As New HttpRequestMessage(method, Server.Endpoint & path)
             request.Headers.TryAddWithoutValidation("Authorization", $"AWS4-HMAC-SHA256 Credential=testing/20260101/{region}/{service}/aws4_request, SignedHeaders=host, Signature=0")
             If target IsNot Nothing Then request.Headers.Add("X-Amz-Target", target)
             If body IsNot Nothing Then request.Content = New StringContent(body, System.Text.Encoding.UTF8, If(target Is Nothing, "text/xml", "application/x-amz-json-1.1"))
@@ -65,8 +36,7 @@ Public Class AmazonFixture
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Server.Kill(True)
-        Server.WaitForExit()
+        Server.Dispose()
     End Sub
 End Class
 
