@@ -76,7 +76,7 @@ Public Module ExtensionesDeSerializacion
     Private Function FindSdlType(target As Type, name As String) As Type
         Dim candidates = AppDomain.CurrentDomain.GetAssemblies.SelectMany(Function(a) [Try](Function() a.GetTypes, New Type() {})).
             Where(Function(c) c.IsClass AndAlso Not c.IsAbstract AndAlso target.IsAssignableFrom(c))
-        Return candidates.First(Function(c) String.Equals(If(c.GetCustomAttribute(Of SDLAttribute)?.Name, c.Name), name, StringComparison.OrdinalIgnoreCase) OrElse
+        Return candidates.First(Function(c) String.Equals(c.GetCustomAttribute(Of SDLAttribute)?.Name, name, StringComparison.OrdinalIgnoreCase) OrElse
                                             String.Equals(c.Name, name, StringComparison.OrdinalIgnoreCase))
     End Function
 

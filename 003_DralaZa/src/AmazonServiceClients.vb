@@ -1,36 +1,24 @@
 ''' <summary>
-''' The Amazon services that AmazonClient hands out but that nothing here calls yet: each holds
-''' only its parent client.
+''' The Amazon services that AmazonClient hands out but that nothing here calls yet: each is only
+''' made from its parent client.
 ''' </summary>
 Public Class IdentityManagementClient
-    Public ReadOnly Property AmazonClient As AmazonClient
-
     Public Sub New(client As AmazonClient)
-        Me.AmazonClient = client
     End Sub
 End Class
 
 Public Class SimpleEmailClient
-    Public ReadOnly Property AmazonClient As AmazonClient
-
     Public Sub New(client As AmazonClient)
-        Me.AmazonClient = client
     End Sub
 End Class
 
 Public Class ElasticBeanstalkClient
-    Public ReadOnly Property AmazonClient As AmazonClient
-
     Public Sub New(client As AmazonClient)
-        Me.AmazonClient = client
     End Sub
 End Class
 
 Public Class LoadBalancerClient
-    Public ReadOnly Property AmazonClient As AmazonClient
-
     Public Sub New(client As AmazonClient)
-        Me.AmazonClient = client
     End Sub
 End Class
 

@@ -7,7 +7,6 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Net
-Imports System.Threading
 Imports System.Threading.Tasks
 Imports Amazon.Amplify.Model
 
@@ -34,7 +33,6 @@ Namespace Amazon.Amplify
     End Class
 
     Public Class AmazonAmplifyClient
-        Implements IDisposable
 
         ' ---- process-wide state ----
         Private NotInheritable Class AppState
@@ -55,25 +53,23 @@ Namespace Amazon.Amplify
 
         ' ---- apps ----
 
-        Public Function ListAppsAsync(request As ListAppsRequest, Optional cancellationToken As CancellationToken = Nothing) As Task(Of ListAppsResponse)
+        Public Function ListAppsAsync(request As ListAppsRequest) As Task(Of ListAppsResponse)
             Return Run(Function()
                            Dim all = Apps.Select(Function(a) CopyApp(a)).ToList()
-                           Dim nextToken As String = Nothing
-                           Dim page = Paginate(all, request?.MaxResults, request?.NextToken, nextToken)
-                           Return New ListAppsResponse With {.Apps = page, .NextToken = nextToken}
+                           Return New ListAppsResponse With {.Apps = Paginate(all, request?.MaxResults, Nothing, Nothing)}
                        End Function)
         End Function
 
-        Public Function CreateAppAsync(request As CreateAppRequest, Optional cancellationToken As CancellationToken = Nothing) As Task(Of CreateAppResponse)
+        Public Function CreateAppAsync(request As CreateAppRequest) As Task(Of CreateAppResponse)
             Return Run(Function()
                            If String.IsNullOrWhiteSpace(request?.Name) Then Throw AmazonAmplifyException.BadRequest("Name is required.")
-                           Dim app As New AppState With {.AppId = NewAppId(), .Name = request.Name, .Repository = request.Repository}
+                           Dim app As New AppState With {.AppId = NewAppId(), .Name = request.Name}
                            Apps.Add(app)
                            Return New CreateAppResponse With {.App = CopyApp(app)}
                        End Function)
         End Function
 
-        Public Function DeleteAppAsync(request As DeleteAppRequest, Optional cancellationToken As CancellationToken = Nothing) As Task(Of DeleteAppResponse)
+        Public Function DeleteAppAsync(request As DeleteAppRequest) As Task(Of DeleteAppResponse)
             Return Run(Function()
                            Dim app = FindApp(request?.AppId)
                            Apps.Remove(app)
@@ -82,7 +78,7 @@ Namespace Amazon.Amplify
         End Function
 
         ''' <summary>Records a deployment: the app's ProductionBranch gets LastDeployTime = now (UTC).</summary>
-        Public Function StartDeploymentAsync(request As StartDeploymentRequest, Optional cancellationToken As CancellationToken = Nothing) As Task(Of StartDeploymentResponse)
+        Public Function StartDeploymentAsync(request As StartDeploymentRequest) As Task(Of StartDeploymentResponse)
             Return Run(Function()
                            Dim app = FindApp(request?.AppId)
                            FindBranch(app, request.BranchName)
@@ -94,7 +90,7 @@ Namespace Amazon.Amplify
         ' ---- branches ----
 
         ''' <summary>Pages of at most MaxResults (0 means all); NextToken is Nothing on the last page.</summary>
-        Public Function ListBranchesAsync(request As ListBranchesRequest, Optional cancellationToken As CancellationToken = Nothing) As Task(Of ListBranchesResponse)
+        Public Function ListBranchesAsync(request As ListBranchesRequest) As Task(Of ListBranchesResponse)
             Return Run(Function()
                            Dim app = FindApp(request?.AppId)
                            Dim all = app.Branches.Select(Function(b) CopyBranch(b)).ToList()
@@ -104,7 +100,7 @@ Namespace Amazon.Amplify
                        End Function)
         End Function
 
-        Public Function CreateBranchAsync(request As CreateBranchRequest, Optional cancellationToken As CancellationToken = Nothing) As Task(Of CreateBranchResponse)
+        Public Function CreateBranchAsync(request As CreateBranchRequest) As Task(Of CreateBranchResponse)
             Return Run(Function()
                            Dim app = FindApp(request?.AppId)
                            If String.IsNullOrWhiteSpace(request.BranchName) Then Throw AmazonAmplifyException.BadRequest("BranchName is required.")
@@ -118,7 +114,7 @@ Namespace Amazon.Amplify
         End Function
 
         ''' <summary>Stores EnableBasicAuth and BasicAuthCredentials on the branch.</summary>
-        Public Function UpdateBranchAsync(request As UpdateBranchRequest, Optional cancellationToken As CancellationToken = Nothing) As Task(Of UpdateBranchResponse)
+        Public Function UpdateBranchAsync(request As UpdateBranchRequest) As Task(Of UpdateBranchResponse)
             Return Run(Function()
                            Dim app = FindApp(request?.AppId)
                            Dim branch = FindBranch(app, request.BranchName)
@@ -128,7 +124,7 @@ Namespace Amazon.Amplify
                        End Function)
         End Function
 
-        Public Function DeleteBranchAsync(request As DeleteBranchRequest, Optional cancellationToken As CancellationToken = Nothing) As Task(Of DeleteBranchResponse)
+        Public Function DeleteBranchAsync(request As DeleteBranchRequest) As Task(Of DeleteBranchResponse)
             Return Run(Function()
                            Dim app = FindApp(request?.AppId)
                            Dim branch = FindBranch(app, request.BranchName)
@@ -139,7 +135,7 @@ Namespace Amazon.Amplify
 
         ' ---- domain associations ----
 
-        Public Function ListDomainAssociationsAsync(request As ListDomainAssociationsRequest, Optional cancellationToken As CancellationToken = Nothing) As Task(Of ListDomainAssociationsResponse)
+        Public Function ListDomainAssociationsAsync(request As ListDomainAssociationsRequest) As Task(Of ListDomainAssociationsResponse)
             Return Run(Function()
                            Dim app = FindApp(request?.AppId)
                            Return New ListDomainAssociationsResponse With {
@@ -149,7 +145,7 @@ Namespace Amazon.Amplify
         End Function
 
         ''' <summary>Each setting's branch must exist; one association per domain name and app.</summary>
-        Public Function CreateDomainAssociationAsync(request As CreateDomainAssociationRequest, Optional cancellationToken As CancellationToken = Nothing) As Task(Of CreateDomainAssociationResponse)
+        Public Function CreateDomainAssociationAsync(request As CreateDomainAssociationRequest) As Task(Of CreateDomainAssociationResponse)
             Return Run(Function()
                            Dim app = FindApp(request?.AppId)
                            If String.IsNullOrWhiteSpace(request.DomainName) Then Throw AmazonAmplifyException.BadRequest("DomainName is required.")
@@ -245,9 +241,6 @@ Namespace Amazon.Amplify
             Return copy
         End Function
 
-        Public Sub Dispose() Implements IDisposable.Dispose
-        End Sub
-
     End Class
 
 End Namespace
@@ -290,18 +283,14 @@ Namespace Amazon.Amplify.Model
     Public Class ListAppsRequest
         ''' <summary>Page size; 0 means all.</summary>
         Public Property MaxResults As Integer
-        Public Property NextToken As String
     End Class
 
     Public Class ListAppsResponse
         Public Property Apps As New List(Of App)
-        ''' <summary>Nothing on the last page.</summary>
-        Public Property NextToken As String
     End Class
 
     Public Class CreateAppRequest
         Public Property Name As String
-        Public Property Repository As String
     End Class
 
     Public Class CreateAppResponse

@@ -10,36 +10,20 @@ Imports System.Net.Http
 Imports System.Net.Http.Headers
 Imports System.Security.Cryptography
 Imports System.Text
-Imports System.Threading
 Imports System.Threading.Tasks
 
 Namespace Amazon.StandIn
 
-    ''' <summary>A raw service answer: status, headers and body text.</summary>
+    ''' <summary>A raw service answer: status and body text.</summary>
     Friend NotInheritable Class AwsHttpResponse
         Public Property StatusCode As HttpStatusCode
+        Public Property IsSuccess As Boolean
         Public Property Body As String
-        Public Property Headers As Dictionary(Of String, String)
-
-        Public ReadOnly Property IsSuccess As Boolean
-            Get
-                Return CInt(StatusCode) >= 200 AndAlso CInt(StatusCode) <= 299
-            End Get
-        End Property
-
-        Public Function Header(name As String) As String
-            Dim value As String = Nothing
-            If Headers IsNot Nothing AndAlso Headers.TryGetValue(name, value) Then Return value
-            Return Nothing
-        End Function
     End Class
 
     Friend NotInheritable Class AwsHttp
 
         Private Shared ReadOnly Http As New HttpClient()
-
-        Private Sub New()
-        End Sub
 
         ''' <summary>
         ''' The base address to send to: AWS_ENDPOINT_URL when set (read on every request), else
@@ -53,38 +37,26 @@ Namespace Amazon.StandIn
 
         ''' <summary>
         ''' Sends one request, signed for the given region and service, and returns the answer
-        ''' whatever its status. Header names in <paramref name="headers"/> are sent as given.
+        ''' whatever its status. <paramref name="target"/>, when given, goes in X-Amz-Target.
         ''' </summary>
-        Public Shared Async Function SendAsync(method As HttpMethod, uri As Uri, body As Byte(), contentType As String,
-                                               headers As IDictionary(Of String, String),
+        Public Shared Async Function SendAsync(method As HttpMethod, uri As Uri, body As Byte(), contentType As String, target As String,
                                                credentials As Amazon.Runtime.AWSCredentials,
-                                               region As String, service As String,
-                                               cancellationToken As CancellationToken) As Task(Of AwsHttpResponse)
+                                               region As String, service As String) As Task(Of AwsHttpResponse)
             Using request As New HttpRequestMessage(method, uri)
                 If body IsNot Nothing Then
                     request.Content = New ByteArrayContent(body)
-                    If contentType IsNot Nothing Then
-                        request.Content.Headers.ContentType = MediaTypeHeaderValue.Parse(contentType)
-                    End If
+                    request.Content.Headers.ContentType = MediaTypeHeaderValue.Parse(contentType)
                 End If
-                If headers IsNot Nothing Then
-                    For Each pair In headers
-                        request.Headers.TryAddWithoutValidation(pair.Key, pair.Value)
-                    Next
-                End If
+                If target IsNot Nothing Then request.Headers.TryAddWithoutValidation("X-Amz-Target", target)
 
-                SigV4Signer.Sign(request, body, credentials, region, service, DateTime.UtcNow)
+                SigV4Signer.Sign(request, body, credentials, region, service)
 
-                Using response = Await Http.SendAsync(request, cancellationToken).ConfigureAwait(False)
-                    Dim result As New AwsHttpResponse With {
+                Using response = Await Http.SendAsync(request).ConfigureAwait(False)
+                    Return New AwsHttpResponse With {
                         .StatusCode = response.StatusCode,
-                        .Body = Await response.Content.ReadAsStringAsync(cancellationToken).ConfigureAwait(False),
-                        .Headers = New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+                        .IsSuccess = response.IsSuccessStatusCode,
+                        .Body = Await response.Content.ReadAsStringAsync().ConfigureAwait(False)
                     }
-                    For Each h In response.Headers.Concat(response.Content.Headers)
-                        result.Headers(h.Key) = String.Join(",", h.Value)
-                    Next
-                    Return result
                 End Using
             End Using
         End Function
@@ -94,57 +66,53 @@ Namespace Amazon.StandIn
     ''' <summary>
     ''' AWS Signature Version 4 for a request whose body is already known. Adds x-amz-date,
     ''' x-amz-content-sha256, X-Amz-Security-Token (when the credentials carry a session token)
-    ''' and Authorization. Signs the host, the content type and every x-amz-* header.
+    ''' and Authorization. Signs the host, the content type and every x-amz-* header. The paths
+    ''' sent here hold only letters, digits, "-", "." and "/", and no query, so the canonical
+    ''' path is the path as sent and the canonical query is empty.
     ''' </summary>
     Friend NotInheritable Class SigV4Signer
 
         Private Const Algorithm As String = "AWS4-HMAC-SHA256"
 
-        Private Sub New()
-        End Sub
-
         Public Shared Sub Sign(request As HttpRequestMessage, body As Byte(),
                                credentials As Amazon.Runtime.AWSCredentials,
-                               region As String, service As String, utcNow As DateTime)
-            Dim keys As Amazon.Runtime.ImmutableCredentials = Nothing
-            If credentials IsNot Nothing Then keys = credentials.GetCredentials()
+                               region As String, service As String)
+            Dim keys = credentials?.GetCredentials()
             If keys Is Nothing OrElse String.IsNullOrEmpty(keys.AccessKey) Then Return ' anonymous: unsigned
 
+            Dim utcNow = DateTime.UtcNow
             Dim amzDate = utcNow.ToString("yyyyMMdd'T'HHmmss'Z'", Globalization.CultureInfo.InvariantCulture)
             Dim dateStamp = utcNow.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture)
             Dim payloadHash = Hex(SHA256.HashData(If(body, Array.Empty(Of Byte)())))
 
-            request.Headers.Remove("x-amz-date")
             request.Headers.TryAddWithoutValidation("x-amz-date", amzDate)
-            request.Headers.Remove("x-amz-content-sha256")
             request.Headers.TryAddWithoutValidation("x-amz-content-sha256", payloadHash)
             If Not String.IsNullOrEmpty(keys.Token) Then
-                request.Headers.Remove("X-Amz-Security-Token")
                 request.Headers.TryAddWithoutValidation("X-Amz-Security-Token", keys.Token)
             End If
 
             ' Headers to sign: host, content-type, and all x-amz-* ones; lower-case names, sorted.
             Dim signed As New SortedDictionary(Of String, String)(StringComparer.Ordinal)
             signed("host") = request.RequestUri.Authority
-            If request.Content IsNot Nothing AndAlso request.Content.Headers.ContentType IsNot Nothing Then
+            If request.Content IsNot Nothing Then
                 signed("content-type") = request.Content.Headers.ContentType.ToString()
             End If
             For Each h In request.Headers
                 Dim name = h.Key.ToLowerInvariant()
                 If name.StartsWith("x-amz-", StringComparison.Ordinal) Then
-                    signed(name) = String.Join(",", h.Value.Select(Function(v) CollapseSpaces(v)))
+                    signed(name) = String.Join(",", h.Value)
                 End If
             Next
             Dim canonicalHeaders As New StringBuilder()
             For Each pair In signed
-                canonicalHeaders.Append(pair.Key).Append(":"c).Append(CollapseSpaces(pair.Value)).Append(ChrW(10))
+                canonicalHeaders.Append(pair.Key).Append(":"c).Append(pair.Value).Append(ChrW(10))
             Next
             Dim signedHeaders = String.Join(";", signed.Keys)
 
             Dim canonicalRequest = String.Join(ChrW(10),
-                request.Method.Method.ToUpperInvariant(),
-                CanonicalPath(request.RequestUri.AbsolutePath),
-                CanonicalQuery(request.RequestUri.Query),
+                request.Method.Method,
+                request.RequestUri.AbsolutePath,
+                "",
                 canonicalHeaders.ToString(),
                 signedHeaders,
                 payloadHash)
@@ -162,49 +130,6 @@ Namespace Amazon.StandIn
             request.Headers.TryAddWithoutValidation("Authorization",
                 $"{Algorithm} Credential={keys.AccessKey}/{scope}, SignedHeaders={signedHeaders}, Signature={signature}")
         End Sub
-
-        ''' <summary>RFC 3986 percent-encoding: only A-Z a-z 0-9 - _ . ~ stay as they are.</summary>
-        Public Shared Function UriEncode(value As String) As String
-            Dim sb As New StringBuilder()
-            For Each b In Encoding.UTF8.GetBytes(If(value, ""))
-                Dim c = ChrW(b)
-                If (c >= "A"c AndAlso c <= "Z"c) OrElse (c >= "a"c AndAlso c <= "z"c) OrElse
-                   (c >= "0"c AndAlso c <= "9"c) OrElse c = "-"c OrElse c = "_"c OrElse c = "."c OrElse c = "~"c Then
-                    sb.Append(c)
-                Else
-                    sb.Append("%"c).Append(b.ToString("X2"))
-                End If
-            Next
-            Return sb.ToString()
-        End Function
-
-        ' Each segment is sent encoded once and, as for every service but S3, encoded once more
-        ' in the canonical request.
-        Private Shared Function CanonicalPath(path As String) As String
-            If String.IsNullOrEmpty(path) Then Return "/"
-            Return String.Join("/", path.Split("/"c).Select(Function(seg) UriEncode(UriEncode(Uri.UnescapeDataString(seg)))))
-        End Function
-
-        Private Shared Function CanonicalQuery(query As String) As String
-            If String.IsNullOrEmpty(query) OrElse query = "?" Then Return ""
-            Dim pairs = query.TrimStart("?"c).Split("&"c).
-                Where(Function(p) p.Length > 0).
-                Select(Function(p)
-                           Dim i = p.IndexOf("="c)
-                           Dim k = If(i < 0, p, p.Substring(0, i))
-                           Dim v = If(i < 0, "", p.Substring(i + 1))
-                           Return New KeyValuePair(Of String, String)(
-                               UriEncode(Uri.UnescapeDataString(k.Replace("+", " "))),
-                               UriEncode(Uri.UnescapeDataString(v.Replace("+", " "))))
-                       End Function).
-                OrderBy(Function(p) p.Key, StringComparer.Ordinal).
-                ThenBy(Function(p) p.Value, StringComparer.Ordinal)
-            Return String.Join("&", pairs.Select(Function(p) p.Key & "=" & p.Value))
-        End Function
-
-        Private Shared Function CollapseSpaces(value As String) As String
-            Return Text.RegularExpressions.Regex.Replace(If(value, "").Trim(), "\s+", " ")
-        End Function
 
         Private Shared Function Hmac(key As Byte(), data As String) As Byte()
             Return HMACSHA256.HashData(key, Encoding.UTF8.GetBytes(data))

@@ -7,7 +7,6 @@ Option Explicit On
 
 Imports System.Net
 Imports System.Net.Http
-Imports System.Threading
 Imports System.Threading.Tasks
 Imports System.Xml.Linq
 Imports Amazon.Route53.Model
@@ -18,21 +17,18 @@ Namespace Amazon.Route53
     ''' <summary>Resource record types, as the text the service uses.</summary>
     Public NotInheritable Class RRType
         Public Const A As String = "A"
-        Private Sub New()
-        End Sub
     End Class
 
     ''' <summary>An error answer from Route 53: status, error code and the service's message.</summary>
     Public Class AmazonRoute53Exception
         Inherits Amazon.Runtime.AmazonServiceException
 
-        Public Sub New(message As String, errorCode As String, requestId As String, statusCode As HttpStatusCode)
-            MyBase.New(message, Amazon.Runtime.ErrorType.Unknown, errorCode, requestId, statusCode)
+        Public Sub New(message As String, errorCode As String, statusCode As HttpStatusCode)
+            MyBase.New(message, Amazon.Runtime.ErrorType.Unknown, errorCode, Nothing, statusCode)
         End Sub
     End Class
 
     Public Class AmazonRoute53Client
-        Implements IDisposable
 
         Private Const ApiVersion As String = "2013-04-01"
         Private Const PublicEndpoint As String = "https://route53.amazonaws.com"
@@ -47,9 +43,8 @@ Namespace Amazon.Route53
         End Sub
 
         ''' <summary>GET /2013-04-01/hostedzone: the first page of hosted zones.</summary>
-        Public Async Function ListHostedZonesAsync(request As ListHostedZonesRequest,
-                                                   Optional cancellationToken As CancellationToken = Nothing) As Task(Of ListHostedZonesResponse)
-            Dim doc = Await GetXmlAsync($"/{ApiVersion}/hostedzone", cancellationToken).ConfigureAwait(False)
+        Public Async Function ListHostedZonesAsync(request As ListHostedZonesRequest) As Task(Of ListHostedZonesResponse)
+            Dim doc = Await GetXmlAsync($"/{ApiVersion}/hostedzone").ConfigureAwait(False)
             Dim result As New ListHostedZonesResponse()
             For Each zone In Descendants(doc.Root, "HostedZone")
                 result.HostedZones.Add(New HostedZone With {
@@ -64,14 +59,9 @@ Namespace Amazon.Route53
         ''' GET /2013-04-01/hostedzone/{Id}/rrset: the first page of record sets. HostedZoneId may be
         ''' the bare id or the "/hostedzone/ID" form the service returns.
         ''' </summary>
-        Public Async Function ListResourceRecordSetsAsync(request As ListResourceRecordSetsRequest,
-                                                          Optional cancellationToken As CancellationToken = Nothing) As Task(Of ListResourceRecordSetsResponse)
-            If request Is Nothing OrElse String.IsNullOrWhiteSpace(request.HostedZoneId) Then
-                Throw New ArgumentException("HostedZoneId is required.", NameOf(request))
-            End If
-            Dim id = request.HostedZoneId.Trim()
-            If id.Contains("/"c) Then id = id.Substring(id.LastIndexOf("/"c) + 1)
-            Dim doc = Await GetXmlAsync($"/{ApiVersion}/hostedzone/{SigV4Signer.UriEncode(id)}/rrset", cancellationToken).ConfigureAwait(False)
+        Public Async Function ListResourceRecordSetsAsync(request As ListResourceRecordSetsRequest) As Task(Of ListResourceRecordSetsResponse)
+            Dim id = request.HostedZoneId.Substring(request.HostedZoneId.LastIndexOf("/"c) + 1)
+            Dim doc = Await GetXmlAsync($"/{ApiVersion}/hostedzone/{id}/rrset").ConfigureAwait(False)
 
             Dim result As New ListResourceRecordSetsResponse()
             For Each rrset In Descendants(doc.Root, "ResourceRecordSet")
@@ -88,38 +78,30 @@ Namespace Amazon.Route53
             Return result
         End Function
 
-        Private Async Function GetXmlAsync(path As String, cancellationToken As CancellationToken) As Task(Of XDocument)
+        Private Async Function GetXmlAsync(path As String) As Task(Of XDocument)
             Dim uri As New Uri(AwsHttp.Endpoint(PublicEndpoint) & path)
             Dim response = Await AwsHttp.SendAsync(HttpMethod.Get, uri, Nothing, Nothing, Nothing,
-                                                   _credentials, SigningRegion, SigningService, cancellationToken).ConfigureAwait(False)
+                                                   _credentials, SigningRegion, SigningService).ConfigureAwait(False)
             If Not response.IsSuccess Then Throw ErrorFrom(response)
-            Try
-                Return XDocument.Parse(response.Body)
-            Catch ex As Xml.XmlException
-                Throw New AmazonRoute53Exception("Route 53 answered with unreadable XML: " & ex.Message,
-                                                 Nothing, response.Header("x-amzn-RequestId"), response.StatusCode)
-            End Try
+            Return XDocument.Parse(response.Body)
         End Function
 
         ' <ErrorResponse><Error><Type/><Code/><Message/></Error><RequestId/></ErrorResponse>
         Private Shared Function ErrorFrom(response As AwsHttpResponse) As AmazonRoute53Exception
             Dim code As String = Nothing
             Dim message As String = Nothing
-            Dim requestId = response.Header("x-amzn-RequestId")
             Try
-                Dim doc = XDocument.Parse(response.Body)
-                Dim err = Descendants(doc.Root, "Error").FirstOrDefault()
+                Dim err = Descendants(XDocument.Parse(response.Body).Root, "Error").FirstOrDefault()
                 If err IsNot Nothing Then
                     code = ChildValue(err, "Code")
                     message = ChildValue(err, "Message")
                 End If
-                requestId = If(ChildValue(doc.Root, "RequestId"), requestId)
             Catch ex As Xml.XmlException
                 ' Not XML: keep the raw body as the message.
             End Try
             If String.IsNullOrEmpty(message) Then message = If(String.IsNullOrWhiteSpace(response.Body), response.StatusCode.ToString(), response.Body)
             Return New AmazonRoute53Exception($"Route 53 error {CInt(response.StatusCode)} ({If(code, response.StatusCode.ToString())}): {message}",
-                                              code, requestId, response.StatusCode)
+                                              code, response.StatusCode)
         End Function
 
         Private Shared Function Descendants(root As XElement, localName As String) As IEnumerable(Of XElement)
@@ -129,9 +111,6 @@ Namespace Amazon.Route53
         Private Shared Function ChildValue(parent As XElement, localName As String) As String
             Return parent.Elements().FirstOrDefault(Function(e) e.Name.LocalName = localName)?.Value
         End Function
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-        End Sub
 
     End Class
 
