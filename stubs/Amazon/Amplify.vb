@@ -3,8 +3,6 @@
 ' keeps the service's state itself: in memory, shared by every client in the process, guarded by
 ' one lock, with no HTTP. Apps and branches are listed in creation order; every call returns
 ' fresh copies of the stored objects. Errors come back as faulted tasks, like a service error.
-Option Strict Off
-Option Explicit On
 
 Imports System.Net
 Imports System.Threading.Tasks

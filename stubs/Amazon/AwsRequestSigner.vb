@@ -2,8 +2,6 @@
 ' (AWS_ENDPOINT_URL when set, else the service's public one), signs each request with AWS
 ' Signature Version 4 and sends it with HttpClient. Requests from anonymous credentials
 ' (no access key) go out unsigned.
-Option Strict Off
-Option Explicit On
 
 Imports System.Net
 Imports System.Net.Http

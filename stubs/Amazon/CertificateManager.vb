@@ -3,8 +3,6 @@
 ' (CertificateManager.ListCertificates, signed with Signature Version 4 for the client's region)
 ' to AWS_ENDPOINT_URL when set, else to https://acm.{region}.amazonaws.com, and reads the real
 ' JSON answer. Only the first page is read, as with one SDK call.
-Option Strict Off
-Option Explicit On
 
 Imports System.Net
 Imports System.Net.Http

@@ -2,8 +2,6 @@
 ' DralaZa library calls. It sends the service's real REST-XML requests (signed with Signature
 ' Version 4 for us-east-1) to AWS_ENDPOINT_URL when set, else to the public Route 53 endpoint,
 ' and reads the real XML answers. Only the first page of each list is read, as with one SDK call.
-Option Strict Off
-Option Explicit On
 
 Imports System.Net
 Imports System.Net.Http
