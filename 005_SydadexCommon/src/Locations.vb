@@ -84,31 +84,21 @@ End Class
 ''' </summary>
 Public Class GenericPathString
     Private ReadOnly Text As String
-
-    Public Sub New(text As String)
-        Me.Text = text
-    End Sub
-
     Public ReadOnly Property Host As String
-        Get
-            Dim start = Text.IndexOf("://")
-            start = If(start < 0, 0, start + 3)
-            Dim [end] = Text.IndexOf("/"c, start)
-            Return If([end] < 0, Text.Substring(start), Text.Substring(start, [end] - start))
-        End Get
-    End Property
-
     ''' <summary>
     ''' What follows the host, from its slash on; empty when nothing follows.
     ''' </summary>
     Public ReadOnly Property Path As String
-        Get
-            Dim start = Text.IndexOf("://")
-            start = If(start < 0, 0, start + 3)
-            Dim [end] = Text.IndexOf("/"c, start)
-            Return If([end] < 0, String.Empty, Text.Substring([end]))
-        End Get
-    End Property
+
+    Public Sub New(text As String)
+        Me.Text = text
+        Dim start = text.IndexOf("://")
+        start = If(start < 0, 0, start + 3)
+        Dim [end] = text.IndexOf("/"c, start)
+        If [end] < 0 Then [end] = text.Length
+        Host = text.Substring(start, [end] - start)
+        Path = text.Substring([end])
+    End Sub
 
     Public Overrides Function ToString() As String
         Return Text
