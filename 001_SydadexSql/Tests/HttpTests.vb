@@ -60,7 +60,7 @@ Public Class HttpTests
 
     <Fact>
     Public Sub DownloadWithProgressReportsBytesAndLogs()
-        Dim body = Enumerable.Range(0, 50000).Select(Function(i) CByte(i Mod 251)).ToArray
+        Dim body = Enumerable.Range(0, 990000).Select(Function(i) CByte(i Mod 251)).ToArray
         Using server = New LocalHttpServer(Sub(c)
                                                c.Response.ContentLength64 = body.Length
                                                c.Response.OutputStream.Write(body, 0, body.Length)
@@ -68,13 +68,13 @@ Public Class HttpTests
             Dim reported As New List(Of Long), log As New LogLines
             Dim progress As New DownloadProgress(Sub(b) reported.Add(b), log)
             Assert.Equal(body, server.Address("file").DownloadBytes(progress))
-            Assert.Equal(50000L, progress.ContentLength)
-            Assert.Equal(50000L, reported.Last)
+            Assert.Equal(990000L, progress.ContentLength)
+            Assert.Equal(990000L, reported.Last)
             Assert.True(reported.Count > 1)
             Assert.Equal(4, log.Lines.Count)
-            Assert.Contains("Content-Length=50000", log.Lines(1))
-            Assert.Equal("Descarga finalizada (0 Mb.)", log.Lines(2))
-            Assert.Equal(50000L, server.Address("file").DownloadSize)
+            Assert.Contains("Content-Length=990000", log.Lines(1))
+            Assert.Equal("Descarga finalizada (0.9 Mb.)", log.Lines(2))
+            Assert.Equal(990000L, server.Address("file").DownloadSize)
         End Using
     End Sub
 

@@ -7,6 +7,7 @@ Public Class TestDrive
     Public Property Owner As String
     Public Property Size As Integer
     Public Property Enabled As Boolean
+    Public Property Inner As IDrive
     <NoSerialize>
     Public Property Secret As String = "kept"
 End Class
@@ -27,8 +28,13 @@ Public Class SerializationTests
             Assert.True(typed.Enabled)
             Assert.Equal("kept", typed.Secret)
         End Using
-        Using server = Serve("TestDrive (Owner = null)")
-            Assert.Null(server.Address().TrySydadexDeserialize(Of TestDrive).Owner)
+        Using server = Serve(ChrW(&HFEFF) & "TestDrive (Owner = null, Inner = TEST DRIVE (Owner = 'in', Inner = TestDrive ()), Size = 7)")
+            Dim outer = server.Address().TrySydadexDeserialize(Of TestDrive)
+            Assert.Null(outer.Owner)
+            Assert.Equal(7, outer.Size)
+            Dim inner = Assert.IsType(Of TestDrive)(outer.Inner)
+            Assert.Equal("in", inner.Owner)
+            Assert.IsType(Of TestDrive)(inner.Inner)
         End Using
     End Sub
 

@@ -9,7 +9,8 @@ Public Module Extensiones
     ''' </summary>
     <Extension()>
     Public Function GetString(bytes As Byte()) As String
-        Return Text.Encoding.UTF8.GetString(bytes)
+        Dim decoded = Text.Encoding.UTF8.GetString(bytes)
+        Return If(decoded.StartsWith(ChrW(&HFEFF)), decoded.Substring(1), decoded)
     End Function
 
     <Extension()>

@@ -118,7 +118,7 @@ Public Module ExtensionesDeUri
               bytesCopiados += bytesLeidos
               progress.Report(bytesCopiados)
             Loop
-            Dim mb = bytesCopiados.Divide(1038336.0)
+            Dim mb = bytesCopiados.Divide(1048576.0)
             If progress IsNot Nothing Then progress.WriteLog($"Descarga finalizada ({Math.Round(mb, 1)} Mb.)")
             If progress IsNot Nothing Then progress.WriteLog($"Tiempo descarga: {Math.Round(t0.SecondsElapsed(2), 1)} s. ({Math.Round(mb.Divide(t0.SecondsElapsed(2)), 2)} Mb/s)")
             Return ms.ToArray

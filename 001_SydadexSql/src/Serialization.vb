@@ -42,39 +42,52 @@ Public Module ExtensionesDeSerializacion
     ''' <summary>
     ''' Builds the object an SDL text describes: the type's SDL name or class name, then
     ''' (Property = value, ...), a value being 'text' (a quote doubled inside), a number, true,
-    ''' false or null. Names compare without regard to case. When T is an interface or abstract,
+    ''' false, null or an object written the same way. Names compare without regard to case. When T is an interface or abstract,
     ''' the loaded class that implements it and carries that name is created.
     ''' </summary>
     <Extension()>
     Public Function SydadexDeserialize(Of T)(text As String) As T
-        Dim open = text.IndexOf("("c)
+        Return ReadObject(text, 0, GetType(T))
+    End Function
+
+    ''' <summary>
+    ''' The object written at pos as NAME (...), leaving pos after its ')'. A property's value
+    ''' may itself be such an object, read as the property's type.
+    ''' </summary>
+    Private Function ReadObject(text As String, ByRef pos As Integer, target As Type) As Object
+        Dim open = text.IndexOf("("c, pos)
         If open < 0 Then Throw New FormatException("SDL: '(' expected.")
-        Dim name = text.Substring(0, open).Trim
-        Dim type = FindSdlType(GetType(T), name)
+        Dim name = text.Substring(pos, open - pos).Trim
+        Dim type = FindSdlType(target, name)
         Dim result = Activator.CreateInstance(type)
-        Dim pos = open + 1
+        pos = open + 1
         SkipBlanks(text, pos)
-        If text(pos) = ")"c Then Return result
+        If text(pos) = ")"c Then pos += 1 : Return result
         Do
             Dim equals = text.IndexOf("="c, pos)
             If equals < 0 Then Throw New FormatException("SDL: '=' expected.")
             Dim propertyName = text.Substring(pos, equals - pos).Trim
             pos = equals + 1
-            Dim value = ReadValue(text, pos)
             Dim prop = type.GetProperties.Single(Function(p) String.Equals(p.Name, propertyName, StringComparison.OrdinalIgnoreCase))
+            Dim mark = text.IndexOfAny({"("c, ","c, ")"c, "'"c}, pos)
+            Dim value = If(mark >= 0 AndAlso text(mark) = "("c, ReadObject(text, pos, prop.PropertyType), ConvertValue(ReadValue(text, pos), prop.PropertyType))
             If prop.GetCustomAttribute(Of NoSerializeAttribute)(True) Is Nothing Then
-                prop.SetValue(result, ConvertValue(value, prop.PropertyType))
+                prop.SetValue(result, value)
             End If
             SkipBlanks(text, pos)
             If text(pos) = ")"c Then Exit Do
             If text(pos) <> ","c Then Throw New FormatException("SDL: ',' or ')' expected.")
             pos += 1
         Loop
+        pos += 1
         Return result
     End Function
 
     Private Function FindSdlType(target As Type, name As String) As Type
-        Dim candidates = AppDomain.CurrentDomain.GetAssemblies.SelectMany(Function(a) [Try](Function() a.GetTypes, New Type() {})).
+        Dim loaded = AppDomain.CurrentDomain.GetAssemblies
+        Dim assemblies = loaded.Concat(loaded.SelectMany(Function(a) a.GetReferencedAssemblies).Select(Function(n) [Try](Function() Assembly.Load(n), Nothing))).
+            Where(Function(a) a IsNot Nothing).Distinct
+        Dim candidates = assemblies.SelectMany(Function(a) [Try](Function() a.GetTypes, New Type() {})).
             Where(Function(c) c.IsClass AndAlso Not c.IsAbstract AndAlso target.IsAssignableFrom(c))
         Return candidates.First(Function(c) String.Equals(c.GetCustomAttribute(Of SDLAttribute)?.Name, name, StringComparison.OrdinalIgnoreCase) OrElse
                                             String.Equals(c.Name, name, StringComparison.OrdinalIgnoreCase))
