@@ -42,8 +42,9 @@ Public Module ExtensionesDeSerializacion
     ''' <summary>
     ''' Builds the object an SDL text describes: the type's SDL name or class name, then
     ''' (Property = value, ...), a value being 'text' (a quote doubled inside), a number, true,
-    ''' false, null or an object written the same way. Names compare without regard to case. When T is an interface or abstract,
-    ''' the loaded class that implements it and carries that name is created.
+    ''' false, null or an object written the same way. Names compare without regard to case. When
+    ''' T is an interface or abstract, the class that implements it and carries that name, in an
+    ''' assembly loaded or referenced by a loaded one, is created.
     ''' </summary>
     <Extension()>
     Public Function SydadexDeserialize(Of T)(text As String) As T
