@@ -74,20 +74,23 @@ Public Class GitHubTests
 
     <Fact>
     Public Sub DirectoryListsCombinesAndDeletes()
-        For Each path In {"a.txt", "docs/b.txt", "docs/c.md", "docs/sub/d.txt"}
+        For Each path In {"a.txt", "docs/b.txt", "docs/c.md", "docs/sub/d.txt", "my docs/e.md"}
             Call New GitHubFileLocation($"github://octo.dirs.main/{path}").WriteText(path)
         Next
         Dim root As New GitHubDirectoryLocation("github://octo.dirs.main/")
         Dim names = Function(files As IEnumerable(Of IFileLocation)) files.Select(Function(f) CType(f, GitHubFileLocation).Path).OrderBy(Function(p) p).ToList
         Assert.Equal({"a.txt"}, names(root.GetFiles("*.txt", SearchOption.TopDirectoryOnly)))
         Assert.Equal({"a.txt", "docs/b.txt", "docs/sub/d.txt"}, names(root.GetFiles("*.TXT", SearchOption.AllDirectories)))
-        Assert.Equal({"docs"}, root.GetDirectories.Select(Function(d) d.DirectoryName))
-        Assert.Equal({"a.txt", "docs/", "docs/b.txt", "docs/c.md", "docs/sub/", "docs/sub/d.txt"}, root.GetAllPaths.OrderBy(Function(p) p))
+        Assert.Equal({"docs", "my docs"}, root.GetDirectories.Select(Function(d) d.DirectoryName).OrderBy(Function(n) n))
+        Assert.Equal({"a.txt", "docs/", "docs/b.txt", "docs/c.md", "docs/sub/", "docs/sub/d.txt", "my docs/", "my docs/e.md"}, root.GetAllPaths.OrderBy(Function(p) p))
 
         Dim b = root.Combine("/docs/b.txt")
         Assert.Equal("docs/b.txt", Text.Encoding.UTF8.GetString(b.ReadAllBytes))
         Dim docs = root.CombineDirectory("docs")
         Assert.Equal({"docs/b.txt", "docs/c.md"}, names(docs.GetFiles("*", SearchOption.TopDirectoryOnly)))
+        Dim myDocs = root.CombineDirectory("my docs")
+        Assert.True(myDocs.Exists)
+        Assert.Equal({"my docs/e.md"}, names(myDocs.GetFiles("*", SearchOption.TopDirectoryOnly)))
         Assert.Equal("github://octo.dirs.main/docs/", b.ParentDirectory.Localizator)
         Assert.Equal("github://octo.dirs.main/", docs.ParentDirectory.Localizator)
         Assert.Null(root.ParentDirectory)

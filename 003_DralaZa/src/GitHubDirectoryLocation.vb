@@ -45,7 +45,7 @@ Public Class GitHubDirectoryLocation
     End Sub
     ''' <summary>
     ''' The combined URL path is decoded so escaped characters such as %20 reach the API as literal
-    ''' characters.
+    ''' characters; CombineDirectory does the same.
     ''' </summary>
     Public Function Combine(filePath As String) As IFileLocation Implements IDirectoryLocation.Combine
         Dim file = Sql.ExtensionesDeString.TrimSlashes(filePath)
@@ -54,7 +54,7 @@ Public Class GitHubDirectoryLocation
 
     Public Function CombineDirectory(directoryPath As String) As IDirectoryLocation Implements IDirectoryLocation.CombineDirectory
         Dim file = Sql.ExtensionesDeString.TrimSlashes(directoryPath)
-        Return New GitHubDirectoryLocation(Me, ExtensionesDeUri.CombineUrl(Uri, file).AbsolutePath)
+        Return New GitHubDirectoryLocation(Me, Common.ExtensionesDeString.UrlDecode(ExtensionesDeUri.CombineUrl(Uri, file).AbsolutePath))
     End Function
 
     ''' <summary>
