@@ -69,7 +69,7 @@ Friend Class AggregationFunctionName
         Dim funcName = MyBase.FunctionCode(functionValue, config)
         Dim withInGroup = functionValue.WithInGroup
         Dim argList = functionValue.FunctionArguments?.WindowArgument
-        Dim forEach = argList.ForEach
+        Dim forEach = argList?.ForEach
         Dim toDate = ToDateValue()
         Dim over = functionValue.OverClause
         Dim hasForEach = forEach IsNot Nothing

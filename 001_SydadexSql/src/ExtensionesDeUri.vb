@@ -163,10 +163,12 @@ Public Module ExtensionesDeUri
       Finally
         uridownloaded.Stop()
       End Try
-      ' A non-success status code throws instead of returning the response. On success the caller
-      ' owns the response and must dispose it.
+      ' A non-success status code disposes the response and throws instead of returning it. On
+      ' success the caller owns the response and must dispose it.
       If Not respuesta.IsSuccessStatusCode Then
-        Throw respuesta.Exception
+        Using respuesta
+          Throw respuesta.Exception
+        End Using
       End If
       Return respuesta
     End Using

@@ -42,6 +42,7 @@ Friend Class TableFilteredResultSet
             Dim tableName = Me.TableIdentifier.FullName
             Dim instance As ICustomFunctionTable = GetType(ICustomFunctionTable).ConcreteTypeNamed(tableName).InvokeConstructor
 
+            If Me.Arguments Is Nothing Then Return instance
             For Each argumentItem As ArgumentItem In Me.Arguments.Items
                 If argumentItem.Name IsNot Nothing Then
                     Dim propInfo As PropertyInfo = instance.GetType.GetPropertyByName(argumentItem.Name.Name)
