@@ -1,5 +1,4 @@
 Partial Friend MustInherit Class TemplateParser
-    Inherits Sydadex.Sql.GoldParser.Parser
 
 #Region " Parser Data Section "
 

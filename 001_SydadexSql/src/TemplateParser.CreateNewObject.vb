@@ -1,7 +1,6 @@
 Imports Sydadex.Sql.GoldParser
 
 Partial Friend MustInherit Class TemplateParser
-    Inherits Sydadex.Sql.GoldParser.Parser
 
     ''' <summary>
     ''' Builds the syntax object for one reduction by dispatching on the rule's index in the

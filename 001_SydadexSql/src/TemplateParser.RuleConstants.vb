@@ -1,5 +1,4 @@
 Partial Friend MustInherit Class TemplateParser
-    Inherits GoldParser.Parser
 
     ''' <summary>
     ''' These numbers have to match, one for one, the rule indexes in the compiled grammar
