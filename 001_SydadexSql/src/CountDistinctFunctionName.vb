@@ -8,7 +8,6 @@ Friend Class CountDistinctFunctionName
     Public Overrides Function SqlFunctionCode(functionValue As FunctionValue, config As Config) As SqlString
         ' Only the first argument is used, and no OVER or WITHIN GROUP is emitted because the base
         ' logic is bypassed.
-        Dim arg = functionValue.Arguments.First.Code(config)
-        Return String.Format("count(DISTINCT {0})", arg)
+        Return String.Format("count(DISTINCT {0})", functionValue.Arguments.First.Code(config))
     End Function
 End Class

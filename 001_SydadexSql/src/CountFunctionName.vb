@@ -9,8 +9,7 @@ Friend Class CountFunctionName
         ' COUNT() becomes count(1). The literal is added to the call's own argument list, so the
         ' change stays on the node.
         If functionValue.Arguments.IsEmpty Then
-            Dim arg1 = ArgumentItem.Create("1")
-            functionValue.FunctionArguments.Items.Items.Add(arg1)
+            functionValue.FunctionArguments.Items.Items.Add(ArgumentItem.Create("1"))
         End If
         Return MyBase.SqlFunctionCode(functionValue, config)
     End Function

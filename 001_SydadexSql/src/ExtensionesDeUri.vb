@@ -142,7 +142,7 @@ Public Module ExtensionesDeUri
   Private Function GetResponse(uri As Uri, options As HttpClientOptions, headers As Dictionary(Of String, String)) As HttpResponseMessage
     ' Credentials given in the options take precedence; otherwise those registered for the URI's
     ' host are used.
-    Dim provider = options.Credentials.IfIsNull(Of ICredentials)(uri.ActualCredentials).HttpClient
+    Dim client = options.Credentials.IfIsNull(Of ICredentials)(uri.ActualCredentials).HttpClient
     Using request = New HttpRequestMessage(options.Method, uri.ToString)
       If options.AuthorizationHeader IsNot Nothing Then request.Headers.Add("Authorization", options.AuthorizationHeader)
       request.Headers.Add("User-Agent", "Sydadex")
@@ -157,7 +157,7 @@ Public Module ExtensionesDeUri
       Try
         ' Blocks on the async send. Any failure is rethrown as DownloadingException naming the
         ' URI.
-        respuesta = provider.SendAsync(request, options.CompletionOption, options.CancellationToken).Result
+        respuesta = client.SendAsync(request, options.CompletionOption, options.CancellationToken).Result
       Catch ex As Exception
         Throw New DownloadingException($"Ha ocurrido un problema al descargar '{uri}' ({ex.Message})", ex.RelevantException)
       Finally
@@ -184,9 +184,8 @@ Public Module ExtensionesDeUri
 
   <Extension()>
   Public Function DownloadSize(uri As Uri) As Long
-    Dim headers As Dictionary(Of String, String) = Nothing
     Dim options = New HttpClientOptions(HttpCompletionOption.ResponseHeadersRead, Nothing)
-    Using resp = uri.GetResponse(options, headers)
+    Using resp = uri.GetResponse(options, Nothing)
       ' Reads only the headers. Returns 0 when there is no Content-Length header.
       Return If(resp.Content.Headers.ContentLength, 0)
     End Using

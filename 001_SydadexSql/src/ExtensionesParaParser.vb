@@ -7,21 +7,19 @@ Public Module ExtensionesParaParser
   ''' A new Context per call, so nothing is shared between parses.
   ''' </summary>
   <Extension()> Friend Function ParseScript(sydadexSql As String) As IStatement
-    Dim adapter As New Context()
-    Return adapter.ParseScript(sydadexSql)
+    Return New Context().ParseScript(sydadexSql)
   End Function
 
   <Extension()> Friend Function ParseScript(sydadexSql As String, strategyfile As IO.FileInfo) As IStatement
-    Dim adapter As New Context(strategyfile)
-    Return adapter.ParseScript(sydadexSql)
+    Return New Context(strategyfile).ParseScript(sydadexSql)
   End Function
 
 
   <Extension()> Public Function ParseSingleSelect(sydadexSql As String, Optional cat As ICatalog = Nothing) As SelectStm
-    Dim l As SqlStm = CType(sydadexSql.ToInstruction, SqlStm)
-    If cat IsNot Nothing Then l.TranspileContext = New SharedContext(cat)
+    Dim statement As SqlStm = CType(sydadexSql.ToInstruction, SqlStm)
+    If cat IsNot Nothing Then statement.TranspileContext = New SharedContext(cat)
     ' Returns Nothing when the statement is not a UnionStatement.
-    Return l.[TryCast](Of UnionStatement)?.SelectStatement
+    Return statement.[TryCast](Of UnionStatement)?.SelectStatement
   End Function
 
   <Extension()> Friend Function ParseSingleSentence(sydadexSql As String) As SqlStm

@@ -11,12 +11,12 @@ Friend Class MemberOfFunctionName
     Public Overrides Function SqlCode(params As IEnumerable(Of String)) As String
         ' Like IsMemberOf, but returns the first listed group the user belongs to, in argument
         ' order, as a literal.
-        Dim l = params.Select(Function(p) p.ToExpression.Evaluate(Of String)).ToList
+        Dim groupNames = params.Select(Function(p) p.ToExpression.Evaluate(Of String)).ToList
 
         Dim userGroups = CurrentDomain.CreateConcreteType(Of ISydadexViewActiveDirectory).ActiveDirectoryMyGroups.
             Select(Function(c) c.Name).ToList
 
-        For Each s In l
+        For Each s In groupNames
             ' The comparison is exact and case-sensitive. No match, or no arguments, gives NULL.
             If userGroups.Contains(s) Then
                 Return s.EntrecomillaSimple

@@ -39,8 +39,7 @@ Friend Class TableFilteredResultSet
     ''' </summary>
     Private ReadOnly Property CustomFunctionTable As ICustomFunctionTable
         Get
-            Dim tableName = Me.TableIdentifier.FullName
-            Dim instance As ICustomFunctionTable = GetType(ICustomFunctionTable).ConcreteTypeNamed(tableName).InvokeConstructor
+            Dim instance As ICustomFunctionTable = GetType(ICustomFunctionTable).ConcreteTypeNamed(Me.TableIdentifier.FullName).InvokeConstructor
 
             If Me.Arguments Is Nothing Then Return instance
             For Each argumentItem As ArgumentItem In Me.Arguments.Items
@@ -62,8 +61,7 @@ Friend Class TableFilteredResultSet
     ''' </summary>
     Public Overrides ReadOnly Property IsCustomFunctionTable As Boolean
         Get
-            Dim tableName = Me.TableIdentifier.FullName
-            Return GetType(ICustomFunctionTable).ConcreteTypeNamed(tableName) IsNot Nothing
+            Return GetType(ICustomFunctionTable).ConcreteTypeNamed(Me.TableIdentifier.FullName) IsNot Nothing
         End Get
     End Property
 
@@ -82,20 +80,19 @@ Friend Class TableFilteredResultSet
     ''' over custom function tables, and anything else is a plain table reference.
     ''' </summary>
     Public Overrides Function BaseQuery(config As Config) As SqlString
-        Dim tableAlias = Me.DefaultTableAlias
         If config.IsRenreVo Then
             Return Me.TableName(config)
         ElseIf Me.IsSydadexView Then
-            Dim result = GetSql(Language.GetSydadexViewName(tableAlias).Value, Me.Arguments, config)
+            Dim result = GetSql(Language.GetSydadexViewName(Me.TableIdentifier.Name).Value, Me.Arguments, config)
             ' A qualified information schema view must read the named database. Every "
             ' INFORMATION_SCHEMA." and " sys." preceded by a space gets the prefix, so "
             ' sys.objects" becomes " Sales.sys.objects" for prefix Sales.
             If Language.IsInformationSchemaView(Me.TableIdentifier.Name) AndAlso Not Me.TableIdentifier.Schema.IsNullOrEmpty Then
                 ' The prefix is every name part except the last.
-                Dim dbFullNmae = Me.TableIdentifier.Parts.AllButLast.Select(Function(part) part.EncorchetaSiToca).Join(".").ToIdentifier
-                Dim dbName = dbFullNmae.Name
+                Dim dbFullName = Me.TableIdentifier.Parts.AllButLast.Select(Function(part) part.EncorchetaSiToca).Join(".").ToIdentifier
+                Dim dbName = dbFullName.Name
                 For Each schema In {"INFORMATION_SCHEMA", "sys"}
-                    result = result.ToString.ReplaceCaseInsensitive($" {schema}.", $" {dbFullNmae.FullName}.{schema}.")
+                    result = result.ToString.ReplaceCaseInsensitive($" {schema}.", $" {dbFullName.FullName}.{schema}.")
                 Next
                 ' db_id() is given the prefix's name, so it resolves to that database rather than
                 ' the current one.
@@ -104,8 +101,7 @@ Friend Class TableFilteredResultSet
             ' Parenthesized so the generated query can stand as a derived table.
             Return Parenthesis(CStr(result))
         ElseIf Me.IsCustomFunctionTable Then
-            Dim sql = Me.CustomFunctionTable.Table.TableToSql
-            Return Parenthesis(sql)
+            Return Parenthesis(Me.CustomFunctionTable.Table.TableToSql)
         Else
             Return Me.TableName(config)
         End If
@@ -228,21 +224,18 @@ Friend Class TableFilteredResultSet
                 Return csv.CsvToSql
             Case SydadexViewName.ActiveDirectoryUsers
                 Dim activeDirectoryView = CurrentDomain.CreateConcreteType(Of ISydadexViewActiveDirectory)
-                Dim value = argumentValue
                 ' A missing argument reaches the lookup as Nothing.
-                Return activeDirectoryView.ActiveDirectoryUsers(CStr(value)).ToCsv.CsvToSql
+                Return activeDirectoryView.ActiveDirectoryUsers(CStr(argumentValue)).ToCsv.CsvToSql
             Case SydadexViewName.ActiveDirectoryGroups
                 Dim activeDirectoryView = CurrentDomain.CreateConcreteType(Of ISydadexViewActiveDirectory)
-                Dim value = argumentValue
-                Return activeDirectoryView.ActiveDirectoryGroups(CStr(value)).ToCsv.CsvToSql
+                Return activeDirectoryView.ActiveDirectoryGroups(CStr(argumentValue)).ToCsv.CsvToSql
             Case SydadexViewName.ActiveDirectoryMyGroups
                 Dim activeDirectoryView = CurrentDomain.CreateConcreteType(Of ISydadexViewActiveDirectory)
                 ' This view takes no argument.
                 Return activeDirectoryView.ActiveDirectoryMyGroups.ToCsv.CsvToSql
             Case SydadexViewName.ActiveDirectoryGroupsOf
                 Dim activeDirectoryView = CurrentDomain.CreateConcreteType(Of ISydadexViewActiveDirectory)
-                Dim value = argumentValue
-                Return activeDirectoryView.ActiveDirectoryUserGroups(CStr(value)).ToCsv.CsvToSql
+                Return activeDirectoryView.ActiveDirectoryUserGroups(CStr(argumentValue)).ToCsv.CsvToSql
             Case Else
                 ' Any view name without a case here throws, so each new view name needs its own
                 ' branch.

@@ -33,7 +33,6 @@ Friend Class TableIdentifierAsAlias
     End Function
 
     Public Function TableName(config As Config) As String
-        Dim dialect = config.ActualDialect
         ' Nothing means a plain table reference, an empty list means a call with no arguments
         ' ("f()"), and anything else renders the arguments in the current dialect.
         If Me.ExpressionList Is Nothing Then
@@ -41,7 +40,7 @@ Friend Class TableIdentifierAsAlias
         ElseIf Me.ExpressionList.Count = 0 Then
             Return Me.TableIdentifier.FullName + "()"
         Else
-            Return Me.TableIdentifier.FullName + "(" + Me.ExpressionList.SQL(dialect) + ")"
+            Return Me.TableIdentifier.FullName + "(" + Me.ExpressionList.SQL(config.ActualDialect) + ")"
         End If
     End Function
 

@@ -24,7 +24,6 @@ Friend Class Unpivot
     End Function
 
     Friend Overrides Function Code(config As Config) As SqlString
-        Dim dialect = config.ActualDialect
         Return $"UNPIVOT ({Me.ValueColumn.PartesEncorchetadas(config)} FOR {Me.PivotColumn.PartesEncorchetadas(config)} IN ({Me.UnPivotColumns.Code(config)})) {Me.TableAliasName.Code(config)}".EnUnaLinea
     End Function
 
