@@ -12,9 +12,9 @@ Public Class CertificateManagerClient
 
     Public Function Certificates() As IEnumerable(Of Amazon.CertificateManager.Model.CertificateSummary)
 
-        Dim Request As New Amazon.CertificateManager.Model.ListCertificatesRequest()
+        Dim request As New Amazon.CertificateManager.Model.ListCertificatesRequest()
 
-        Return Client.ListCertificatesAsync(Request).Result.CertificateSummaryList
+        Return Client.ListCertificatesAsync(request).Result.CertificateSummaryList
 
     End Function
 
@@ -23,9 +23,7 @@ Public Class CertificateManagerClient
     ''' </summary>
     Public Function ListCertificates() As IEnumerable(Of AwsCertificate)
 
-        Dim Items = Certificates.OrderBy(Function(cert) cert.DomainName)
-
-        Return Items.Select(Function(cert) New AwsCertificate(cert)).ToList
+        Return Certificates.OrderBy(Function(cert) cert.DomainName).Select(Function(cert) New AwsCertificate(cert)).ToList
 
     End Function
 

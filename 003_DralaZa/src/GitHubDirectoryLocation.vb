@@ -53,8 +53,8 @@ Public Class GitHubDirectoryLocation
     End Function
 
     Public Function CombineDirectory(directoryPath As String) As IDirectoryLocation Implements IDirectoryLocation.CombineDirectory
-        Dim file = Sql.ExtensionesDeString.TrimSlashes(directoryPath)
-        Return New GitHubDirectoryLocation(Me, Common.ExtensionesDeString.UrlDecode(ExtensionesDeUri.CombineUrl(Uri, file).AbsolutePath))
+        Dim directory = Sql.ExtensionesDeString.TrimSlashes(directoryPath)
+        Return New GitHubDirectoryLocation(Me, Common.ExtensionesDeString.UrlDecode(ExtensionesDeUri.CombineUrl(Uri, directory).AbsolutePath))
     End Function
 
     ''' <summary>
@@ -80,7 +80,7 @@ Public Class GitHubDirectoryLocation
     ''' One client is shared by the whole recursive walk; a walk makes one API call per folder
     ''' visited.
     ''' </summary>
-    Friend Function GetFiles(recursive As SearchOption, Optional client As GitHubClient = Nothing) As IEnumerable(Of RepositoryContent)
+    Friend Function GetFiles(mode As SearchOption, Optional client As GitHubClient = Nothing) As IEnumerable(Of RepositoryContent)
         If client Is Nothing Then client = CreateClient()
         Dim trimmedPath = Me.Path?.TrimEnd("/"c)
         Dim list As IReadOnlyList(Of RepositoryContent)
@@ -101,9 +101,9 @@ Public Class GitHubDirectoryLocation
         Dim ret As New List(Of RepositoryContent)
         For Each file In list
             ret.Add(file)
-            If file.Type = ContentType.Dir AndAlso recursive = IO.SearchOption.AllDirectories Then
-                Dim sons = New GitHubDirectoryLocation(Me, file.Path)
-                ret.AddRange(sons.GetFiles(IO.SearchOption.AllDirectories, client))
+            If file.Type = ContentType.Dir AndAlso mode = IO.SearchOption.AllDirectories Then
+                Dim subdirectory = New GitHubDirectoryLocation(Me, file.Path)
+                ret.AddRange(subdirectory.GetFiles(IO.SearchOption.AllDirectories, client))
             End If
         Next
         Return ret

@@ -58,7 +58,7 @@ Public Class GitHubFileLocation
         Dim client = CreateClient()
         ' The sha only chooses between the "edited" and "created" commit messages.
         Dim sha = TryGetLocationSha()
-        Dim s = Convert.ToBase64String(content)
+        Dim base64Content = Convert.ToBase64String(content)
         Dim message As String
         If sha.IsNotNullOrEmpty Then
             message = String.Format(Common.Language.Literals.EditedFileParameterBetweenAccents, filePath)
@@ -67,14 +67,14 @@ Public Class GitHubFileLocation
         End If
 
         Dim blob As New NewBlob With {
-            .Content = s,
+            .Content = base64Content,
             .Encoding = EncodingType.Base64
             }
         Dim newBlob = client.Git.Blob.Create(Me.RepositoryOwner, Me.RepositoryName, blob).Result
         ' The tree entry points at this blob's sha; this post allows three minutes.
         Dim postBlob = client.Connection.Post(Of BlobReference)(ApiUrls.Blobs(Me.RepositoryOwner, Me.RepositoryName), blob, Nothing, Nothing, TimeSpan.FromMinutes(3), Nothing).Result.Body
-        Dim oldRef = $"heads/{Me.Branch}".NoTranslate
-        Dim branchRef = client.Git.Reference.Get(Me.RepositoryOwner, Me.RepositoryName, oldRef).Result
+        Dim branchRefName = $"heads/{Me.Branch}".NoTranslate
+        Dim branchRef = client.Git.Reference.Get(Me.RepositoryOwner, Me.RepositoryName, branchRefName).Result
         Dim oldCommit = client.Git.Commit.Get(Me.RepositoryOwner, Me.RepositoryName, branchRef.Object.Sha).Result
 
         Dim newTree As New NewTree With {
@@ -94,7 +94,7 @@ Public Class GitHubFileLocation
 
         ' Until this ref update runs, the new blob, tree and commit are not reachable from the
         ' branch.
-        Dim updateRef = client.Git.Reference.Update(Me.RepositoryOwner, Me.RepositoryName, oldRef, New ReferenceUpdate(postCommit.Sha)).Result
+        client.Git.Reference.Update(Me.RepositoryOwner, Me.RepositoryName, branchRefName, New ReferenceUpdate(postCommit.Sha)).Wait()
     End Sub
 
     Public Sub WriteText(content As String, Optional engine As EngineContext = Nothing) Implements IWriteText.WriteText
@@ -112,16 +112,16 @@ Public Class GitHubFileLocation
     Private Function WriteText(filePath As String, content As String) As String
         Dim client = CreateClient()
         Dim sha = TryGetLocationSha()
-        Dim r As Task(Of RepositoryContentChangeSet)
+        Dim changeTask As Task(Of RepositoryContentChangeSet)
         If sha.IsNotNullOrEmpty Then
             Dim changes As New UpdateFileRequest(String.Format(Common.Language.Literals.EditedFileParameterBetweenAccents, filePath), content, sha, Me.Branch, True)
-            r = client.Repository.Content.UpdateFile(Me.RepositoryOwner, Me.RepositoryName, filePath, changes)
+            changeTask = client.Repository.Content.UpdateFile(Me.RepositoryOwner, Me.RepositoryName, filePath, changes)
         Else
             Dim changes As New CreateFileRequest(String.Format(Common.Language.Literals.CreatedFileParameterBetweenAccents, filePath), content, Me.Branch, True)
-            r = client.Repository.Content.CreateFile(Me.RepositoryOwner, Me.RepositoryName, filePath, changes)
+            changeTask = client.Repository.Content.CreateFile(Me.RepositoryOwner, Me.RepositoryName, filePath, changes)
         End If
         ' Returns the sha of the new content.
-        Return r.Result.Content.Sha
+        Return changeTask.Result.Content.Sha
     End Function
 
     Public Sub UpdateReadOnlyState() Implements IWritableUnit.UpdateReadOnlyState
@@ -144,10 +144,10 @@ Public Class GitHubFileLocation
         ' The location is recorded before downloading, so it stays listed even if the download
         ' fails.
         FilesReaded.Add(Me.Localizator)
-        Dim file = client.Git.Blob.Get(Me.RepositoryOwner, Me.RepositoryName, sha).Result
+        Dim blob = client.Git.Blob.Get(Me.RepositoryOwner, Me.RepositoryName, sha).Result
         ' Blob content arrives as Base64 split across lines; the pieces are joined without
         ' separators before decoding.
-        Return String.Join(String.Empty, file.Content.Lineas).DecodeBytesBase64
+        Return String.Join(String.Empty, blob.Content.Lineas).DecodeBytesBase64
     End Function
 
     ''' <summary>
@@ -157,9 +157,9 @@ Public Class GitHubFileLocation
         Dim client = CreateClient()
         Dim sha = GetLocationSha(client)
         ' The commit message names only the file name, not the full path.
-        Dim updateRequest As New DeleteFileRequest(String.Format(Common.Language.Literals.DeletedFileParameterBetweenAccents, FileName), sha, Me.Branch)
+        Dim deleteRequest As New DeleteFileRequest(String.Format(Common.Language.Literals.DeletedFileParameterBetweenAccents, FileName), sha, Me.Branch)
         Try
-            client.Repository.Content.DeleteFile(Me.RepositoryOwner, Me.RepositoryName, Me.Path, updateRequest).Wait
+            client.Repository.Content.DeleteFile(Me.RepositoryOwner, Me.RepositoryName, Me.Path, deleteRequest).Wait
         Catch ex As AggregateException
             Throw ex.RelevantException
         End Try

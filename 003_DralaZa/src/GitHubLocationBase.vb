@@ -89,15 +89,13 @@ Public MustInherit Class GitHubLocationBase
     ''' "octo.my.repo.main" gives octo, my.repo, main. Owner and branch cannot contain dots.
     ''' </summary>
     Public Sub New(path As GenericPathString)
-        Dim o = path.Host
-        Dim a = path.ToString
-        Dim s = o.Split(".")
-        If s.Count >= 3 Then
-            Me.RepositoryOwner = s.First
-            Me.RepositoryName = s.Skip(1).AllButLast.Join(".")
-            Me.Branch = s.Last
+        Dim labels = path.Host.Split(".")
+        If labels.Count >= 3 Then
+            Me.RepositoryOwner = labels.First
+            Me.RepositoryName = labels.Skip(1).AllButLast.Join(".")
+            Me.Branch = labels.Last
         Else
-            Throw New SydadexException(String.Format(Common.Language.Literals.TheValueIsNotAValidGithubAddressParameterBetweenParentheses, a))
+            Throw New SydadexException(String.Format(Common.Language.Literals.TheValueIsNotAValidGithubAddressParameterBetweenParentheses, path.ToString))
         End If
         Me.Path = path.Path.TrimStartingSlash
     End Sub
@@ -135,9 +133,9 @@ Public MustInherit Class GitHubLocationBase
             If client Is Nothing Then client = CreateClient()
             ' Paths are compared without a final slash because directory paths keep one.
             Dim info = DirectCast(Me.ParentDirectory(), GitHubDirectoryLocation).
-                GetFiles(SearchOption.TopDirectoryOnly).FirstOrDefault(Function(c) DirectCast(c, RepositoryContentInfo).Path.TrimFinalSlash = Me.Path.TrimFinalSlash)
+                GetFiles(SearchOption.TopDirectoryOnly).FirstOrDefault(Function(c) c.Path.TrimFinalSlash = Me.Path.TrimFinalSlash)
             If info Is Nothing Then Throw New SydadexException(String.Format(Common.Language.Literals.FileNotFoundParameter, Me.Path))
-            Return DirectCast(info, RepositoryContentInfo).Sha
+            Return info.Sha
         ElseIf ExtensionesDeDirectoryLocation.GetFilesTopDirectory(Me.Cast(Of GitHubDirectoryLocation)) IsNot Nothing Then
             ' The root has no entry in any listing, so a fixed marker stands for its sha.
             Return "root" 'Sha root

@@ -6,8 +6,8 @@ Public Class Route53Client
 
     Public ReadOnly Property Client As Amazon.Route53.AmazonRoute53Client
 
-    Public Sub New(client As AmazonClient)
-        Me.Client = New Amazon.Route53.AmazonRoute53Client(client.Credentials, client.Region)
+    Public Sub New(awsClient As AmazonClient)
+        Me.Client = New Amazon.Route53.AmazonRoute53Client(awsClient.Credentials, awsClient.Region)
     End Sub
 
     Public Function ListHostedZones() As List(Of Amazon.Route53.Model.HostedZone)
@@ -22,8 +22,7 @@ Public Class Route53Client
             .HostedZoneId = zone.Id
         }
         ' A single page only; no paging markers are followed.
-        Dim result = Me.Client.ListResourceRecordSetsAsync(request).Result.ResourceRecordSets
-        Return result
+        Return Me.Client.ListResourceRecordSetsAsync(request).Result.ResourceRecordSets
     End Function
 
     Public Function GetAlias(zone As Amazon.Route53.Model.HostedZone) As String

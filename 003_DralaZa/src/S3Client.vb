@@ -16,10 +16,10 @@ Public Class S3Client
     Public Shared PublicReadACL As Amazon.S3.S3CannedACL = Amazon.S3.S3CannedACL.PublicRead
     Public Shared PrivateACL As Amazon.S3.S3CannedACL = Amazon.S3.S3CannedACL.BucketOwnerFullControl
 
-    Friend Sub New(client As AmazonClient)
+    Friend Sub New(awsClient As AmazonClient)
         ' Kept so that PutBucket creates buckets in the region this client targets.
-        Me.AmazonClient = client
-        Me.Client = New Amazon.S3.AmazonS3Client(client.Credentials, client.Region)
+        Me.AmazonClient = awsClient
+        Me.Client = New Amazon.S3.AmazonS3Client(awsClient.Credentials, awsClient.Region)
     End Sub
 
     Public Function ListBuckets() As IEnumerable(Of Amazon.S3.Model.S3Bucket)
@@ -103,17 +103,17 @@ Public Class S3Client
         End If
     End Function
 
-    Public Sub PutPublicAccessBlock(bucketName As String, blockPublickPolicy As Boolean)
+    Public Sub PutPublicAccessBlock(bucketName As String, blockPublicPolicy As Boolean)
         ' ACL blocking is always on, whatever the flag. Only the policy-related settings
-        ' follow blockPublickPolicy.
+        ' follow blockPublicPolicy.
         Dim request As New Amazon.S3.Model.PutPublicAccessBlockRequest With {
             .BucketName = bucketName,
             .PublicAccessBlockConfiguration = New Amazon.S3.Model.PublicAccessBlockConfiguration() With
                 {
                     .BlockPublicAcls = True,
                     .IgnorePublicAcls = True,
-                    .BlockPublicPolicy = blockPublickPolicy,
-                    .RestrictPublicBuckets = blockPublickPolicy
+                    .BlockPublicPolicy = blockPublicPolicy,
+                    .RestrictPublicBuckets = blockPublicPolicy
                 }
         }
         Me.Client.PutPublicAccessBlockAsync(request).Wait()
@@ -121,10 +121,9 @@ Public Class S3Client
 
     Public Sub PutBucketAllowPublicReadPolicy(ByVal bucketName As String)
 
-        Dim blockPublickPolicy As Boolean = False
         ' This must run before the policy is put, because S3 rejects a public policy while
         ' public policies are blocked.
-        Me.PutPublicAccessBlock(bucketName, blockPublickPolicy)
+        Me.PutPublicAccessBlock(bucketName, blockPublicPolicy:=False)
 
         Dim policy = "{" & vbCrLf &
                      "  ""Version"": ""2008-10-17""," & vbCrLf &
@@ -240,8 +239,7 @@ Public Class S3Client
     End Function
 
     Public Sub DownloadObject(ByVal bucketName As String, ByVal key As String, ByVal file As IO.FileInfo)
-        Dim stream = Me.GetObject(bucketName, key)
-        file.WriteBinaryStream(stream)
+        file.WriteBinaryStream(Me.GetObject(bucketName, key))
     End Sub
 
     Public Function TryGetObject(ByVal bucketName As String, ByVal key As String) As IO.Stream
@@ -269,8 +267,7 @@ Public Class S3Client
             .BucketName = bucketName,
             .Key = key
         }
-        ' Result forces the wait; the response itself is not used.
-        Dim ret = Me.Client.DeleteObjectAsync(request).Result
+        Me.Client.DeleteObjectAsync(request).Wait()
     End Sub
 
     Public Function ExistsObject(ByVal bucketName As String, ByVal key As String) As Boolean
@@ -285,14 +282,14 @@ Public Class S3Client
     End Function
 
 
-    Public Sub CopyObject(ByVal bucketName As String, ByVal sourceKey As String, ByVal targekey As String)
+    Public Sub CopyObject(ByVal bucketName As String, ByVal sourceKey As String, ByVal targetKey As String)
         ' The copy stays in the same bucket. It always gets reduced-redundancy storage and a
         ' public-read ACL, whatever the source had.
         Dim request As New Amazon.S3.Model.CopyObjectRequest With {
             .DestinationBucket = bucketName,
             .SourceBucket = bucketName,
             .SourceKey = sourceKey,
-            .DestinationKey = targekey,
+            .DestinationKey = targetKey,
             .StorageClass = Amazon.S3.S3StorageClass.ReducedRedundancy,
             .CannedACL = Amazon.S3.S3CannedACL.PublicRead
         }

@@ -8,7 +8,6 @@ Imports Amazon.S3
 Imports Amazon.S3.Model
 Imports Sydadex.Common
 Imports Sydadex.Sql
-Imports Google.Cloud.Translation.V2
 Imports Microsoft.Extensions.Configuration
 Imports Microsoft.Win32
 Public Class AmazonClient
@@ -114,7 +113,7 @@ Public Class AmazonClient
   End Sub
 
   Public Sub New(key As AmazonKey)
-    Me.New(GetCredentials(CType(key, IAmazonKey)))
+    Me.New(GetCredentials(key))
   End Sub
 
   Public Sub New(accountCredentials As AWSCredentials)
@@ -331,8 +330,7 @@ Public Class AmplifyClient
     .Name = appName
   }
     Dim createAppResponse = Client.CreateAppAsync(request).Result
-    Dim app As Amazon.Amplify.Model.App = createAppResponse.App
-    Return app
+    Return createAppResponse.App
   End Function
 
   Public Function ExistsBranch(appId As String, branchName As String) As Boolean
@@ -441,9 +439,9 @@ Public Class AmplifyClient
     ''' </summary>
     Public ReadOnly Property Domain As String
       Get
-        For Each domainAssociationI In ownerClient.ListDomainAssociations(AppId)
-          Dim result = domainAssociationI.DomainName
-          For Each subDomain In domainAssociationI.SubDomains
+        For Each domainAssociation In ownerClient.ListDomainAssociations(AppId)
+          Dim result = domainAssociation.DomainName
+          For Each subDomain In domainAssociation.SubDomains
             If subDomain.SubDomainSetting?.BranchName = BranchName Then
               If subDomain.SubDomainSetting.Prefix IsNot Nothing Then
                 result = $"{subDomain.SubDomainSetting.Prefix}.{result}"
