@@ -60,7 +60,7 @@ Partial Public Class Application
         Dim cro_viewer_yellow As Object = ColorConverter.ConvertFromString("#FFb0822e")
         Dim cro_viewer_dark_brown As Object = ColorConverter.ConvertFromString("#FF70541e")
         Dim office_selection_yellow As Object = ColorConverter.ConvertFromString("#FFfccf79")
-        Dim office_hower_orange As Object = ColorConverter.ConvertFromString("#FFfce3b3")
+        Dim office_hover_orange As Object = ColorConverter.ConvertFromString("#FFfce3b3")
         With pal
             'Menu de la ventana con los botones, etc
             .SetColor("Backstage.Window.Background",
@@ -104,16 +104,14 @@ Partial Public Class Application
                       office_selection_yellow)
             'Menus no activado
             .SetColor("HoverBackground",
-                      office_hower_orange)
+                      office_hover_orange)
             .SetColor("HoverBorder",
-                      office_hower_orange)
+                      office_hover_orange)
 
         End With
         ' The custom palette is layered over Office2019White and registered before the base theme
         ' loading runs.
-        Dim customTheme = Theme.CreateTheme(pal,
-                                            Theme.Office2019White)
-        Theme.RegisterTheme(customTheme)
+        Theme.RegisterTheme(Theme.CreateTheme(pal, Theme.Office2019White))
         MyBase.InitialLoadTheme()
     End Sub
 
@@ -162,8 +160,8 @@ Partial Public Class Application
         End If
     End Sub
 
-    Public Sub AbrirNuevaMainWindow(inf As Common.Dashboard)
-        Dim w As New View.MainWindow(inf)
+    Public Sub AbrirNuevaMainWindow(dashboard As Common.Dashboard)
+        Dim w As New View.MainWindow(dashboard)
         RegisterMainWindow(w)
         ' Show is queued on the dispatcher at Render priority, so this returns before the window
         ' appears.
@@ -273,8 +271,7 @@ Partial Public Class Application
                         ' Only the first parameter is used as the file; an attempt without
                         ' parameters just brings the application forward and is dropped.
                         If ficheroIntentoNuevo.Parameters.EmptyIfNull().Count <> 0 Then
-                            Dim filename = ficheroIntentoNuevo.Parameters.First()
-                            AbrirNuevaMainWindow(filename)
+                            AbrirNuevaMainWindow(ficheroIntentoNuevo.Parameters.First())
                         End If
                         ficherosIntentosNuevo.Remove(ficheroIntentoNuevo)
                     Next

@@ -6,10 +6,9 @@ Public Module ExtensionesDeBaseLayoutItem
     Public Iterator Function Terminals(item As BaseLayoutItem) As IEnumerable(Of LayoutPanel)
         ' Walks groups depth first and yields only the leaves; an empty group yields nothing.
         If TypeOf item Is LayoutGroup Then
-            Dim group = DirectCast(item, LayoutGroup)
-            For Each child In group.Items
-                For Each panelCode In child.Terminals
-                    Yield panelCode
+            For Each child In DirectCast(item, LayoutGroup).Items
+                For Each panel In child.Terminals
+                    Yield panel
                 Next
             Next
         Else
