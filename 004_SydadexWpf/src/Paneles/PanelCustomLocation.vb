@@ -196,9 +196,7 @@ Namespace Paneles
         End Sub
 
         Private Sub SelectDocumentServerDirectoryLocation(defaultLocation As IDirectoryLocation)
-            Dim result = PanelSelectServerLocation.SelectDirectory(defaultLocation)
-
-            Me.Localizator = result?.Localizator
+            Me.Localizator = PanelSelectServerLocation.SelectDirectory(defaultLocation)?.Localizator
         End Sub
 
         ''' <summary>

@@ -12,9 +12,7 @@ Namespace Paneles
 #Region "Objetos bindeados"
 
         Public Overloads Shared Sub ShowDialog(ds As IDataSource)
-            Dim panel As New PanelDatabaseProperties(ds)
-
-            ExtensionesDePanelBase.ShowDialog(panel)
+            ExtensionesDePanelBase.ShowDialog(New PanelDatabaseProperties(ds))
         End Sub
 
         Public Property SelectedView As PanelDatabasePropertiesViews

@@ -22,7 +22,7 @@ Public MustInherit Class BotonesPanelType
     ''' Until a type of this family is chosen, this falls back to the default type of the first
     ''' super type. SuperTypes must not be empty.
     ''' </summary>
-    Public ReadOnly Property PreViousPanelType As PanelType
+    Public ReadOnly Property PreviousPanelType As PanelType
         Get
             If Not _PreviousPanelType.HasValue Then
                 Return Sydadex.Common.ExtensionesDePanelType.DefaultPanelType(SuperTypes.First)
@@ -87,12 +87,12 @@ Public MustInherit Class BotonesPanelType
         End Set
     End Property
 
-    Private Sub CambiarPanelType(ct As PanelType)
-        Me.PanelType = ct
+    Private Sub CambiarPanelType(newPanelType As PanelType)
+        Me.PanelType = newPanelType
     End Sub
 
     Private Sub SetPreviousPanelType()
-        Me.PanelType = PreViousPanelType
+        Me.PanelType = PreviousPanelType
     End Sub
 End Class
 
